@@ -19,14 +19,14 @@ Public Class Form1
     ''' The settings file sits in the executable's directory.
     ''' </summary>
     Public datPath As String = Path.GetDirectoryName( _
-                System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).ToString _
+                System.Reflection.Assembly.GetExecutingAssembly().Location).ToString _
                 + "\WMmemo.dat"
     ''' <summary>
     ''' Eleven slots, of which only 0 to 3 are read and written.
     ''' </summary>
     Public dat(10) As String
     Public helpFileName As String = Path.GetDirectoryName( _
-                System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).ToString _
+                System.Reflection.Assembly.GetExecutingAssembly().Location).ToString _
                 + "\WMmemo.html"
 
     Public NOFD_FileName As String
@@ -268,7 +268,7 @@ Public Class Form1
     End Sub
 
     Private Sub mnuDispZoomSelect01_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDispZoomSelect01.Click
-        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, Me.FontSizeOrg * 0.6, FontStyle.Regular)
+        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, CSng(Me.FontSizeOrg * 0.6), FontStyle.Regular)
         Me.dat(2) = 1
         Me.mnuDispZoomSelect00.Checked = False
         Me.mnuDispZoomSelect01.Checked = True
@@ -279,7 +279,7 @@ Public Class Form1
     End Sub
 
     Private Sub mnuDispZoomSelect02_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDispZoomSelect02.Click
-        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, Me.FontSizeOrg * 0.8, FontStyle.Regular)
+        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, CSng(Me.FontSizeOrg * 0.8), FontStyle.Regular)
         Me.dat(2) = 2
         Me.mnuDispZoomSelect00.Checked = False
         Me.mnuDispZoomSelect01.Checked = False
@@ -290,7 +290,7 @@ Public Class Form1
     End Sub
 
     Private Sub mnuDispZoomSelect03_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDispZoomSelect03.Click
-        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, Me.FontSizeOrg * 1.4, FontStyle.Regular)
+        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, CSng(Me.FontSizeOrg * 1.4), FontStyle.Regular)
         Me.dat(2) = 3
         Me.mnuDispZoomSelect00.Checked = False
         Me.mnuDispZoomSelect01.Checked = False
@@ -301,7 +301,7 @@ Public Class Form1
     End Sub
 
     Private Sub mnuDispZoomSelect04_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDispZoomSelect04.Click
-        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, Me.FontSizeOrg * 1.8, FontStyle.Regular)
+        Me.TextBox1.Font = New Font(Me.TextBox1.Font.Name, CSng(Me.FontSizeOrg * 1.8), FontStyle.Regular)
         Me.dat(2) = 4
         Me.mnuDispZoomSelect00.Checked = False
         Me.mnuDispZoomSelect01.Checked = False
