@@ -39,7 +39,7 @@ Partial Public Class NewSaveFileDialog
 
     End Sub
 
-    Private Declare Ansi Function SHGetFileInfo Lib "coredll.dll" (ByRef pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
+    Private Declare Ansi Function SHGetFileInfo Lib "coredll.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
 
     Private Const SHGFI_TYPENAME As Integer = &H400
     Private Const SHGFI_ICON As Integer = &H100
