@@ -7,7 +7,10 @@
 Module Ui
     <ThreadStatic> Private answers As Queue(Of Action(Of Form))
     <ThreadStatic> Private handled As List(Of Form)
-    ''' <summary>Captions of the modal windows that opened with no answer queued; each was closed.</summary>
+    ''' <summary>
+    ''' Captions of the modal windows that opened with no answer queued, and errors of the answers;
+    ''' each such window was closed.
+    ''' </summary>
     <ThreadStatic> Public Unexpected As List(Of String)
 
     ''' <summary>Queues what the user does in the next modal window that opens.</summary>
@@ -21,19 +24,31 @@ Module Ui
     End Sub
 
     Private Sub OnIdle(ByVal sender As Object, ByVal e As EventArgs)
-        handled.RemoveAll(Function(f) Not f.Visible)
         Dim top As Form = Nothing
         For Each f As Form In Application.OpenForms
             If f.Modal AndAlso f.Visible Then top = f
         Next
         If top Is Nothing OrElse handled.Contains(top) Then Return
         handled.Add(top)
+        AddHandler top.VisibleChanged, AddressOf OnHidden
         If answers.Count = 0 Then
             Unexpected.Add(top.Text)
             top.DialogResult = DialogResult.Cancel
         Else
-            answers.Dequeue()(top)
+            Try
+                answers.Dequeue()(top)
+            Catch ex As Exception
+                Unexpected.Add(ex.Message)
+                top.DialogResult = DialogResult.Cancel
+            End Try
         End If
+    End Sub
+
+    Private Sub OnHidden(ByVal sender As Object, ByVal e As EventArgs)
+        Dim form As Form = sender
+        If form.Visible Then Return
+        handled.Remove(form)
+        RemoveHandler form.VisibleChanged, AddressOf OnHidden
     End Sub
 
     ''' <summary>The program's folder, where WMmemo.dat and WMmemo.html are.</summary>
