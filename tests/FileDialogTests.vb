@@ -52,12 +52,12 @@ Public Class FileDialogTests
             Sub(d)
                 Activate(d.ListView_file, "wmtest")
                 Raise(d.ListView_file, "OnColumnClick", New ColumnClickEventArgs(3))
-                bySize = d.ListView_file.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+                bySize = Names(d.ListView_file)
                 Raise(d.ListView_file, "OnColumnClick", New ColumnClickEventArgs(0))
-                byName = d.ListView_file.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+                byName = Names(d.ListView_file)
                 d.mnuUp.PerformClick()
                 up = d.TextBox_dir.Text
-                upRows = d.ListView_file.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+                upRows = Names(d.ListView_file)
                 d.DialogResult = DialogResult.OK
             End Sub)
 

@@ -106,6 +106,11 @@ Module Ui
         Raise(list, "OnItemActivate", EventArgs.Empty)
     End Sub
 
+    ''' <summary>The rows' names, in the order listed.</summary>
+    Function Names(ByVal list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+    End Function
+
     ''' <summary>Each row as its name, date left out, type and size: "a.txt|txt|512B".</summary>
     Function Rows(ByVal list As ListView) As String()
         Return list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(2).Text & "|" & i.SubItems(3).Text).ToArray()
