@@ -70,6 +70,7 @@ Public Class Form1
             MessageBox.Show("DATAファイルが作成できません。", "注意", _
                             MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Me.Close()
+            Exit Sub
         End Try
 
         ' The file holds one setting per line, in the order dat(0) to dat(3). Reading stops at end
@@ -472,7 +473,8 @@ Public Class Form1
                     Me.Label_Name.Text = Me.FileName
 
                 Catch ex As Exception
-
+                    MessageBox.Show("ファイルが保存できません。", "注意", _
+                                    MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 End Try
 
             End If

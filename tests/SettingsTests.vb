@@ -109,4 +109,20 @@ Public Class SettingsTests
         Assert.False(form.SimpleIcon)
         Assert.Equal("0", DatLines()(3))
     End Sub
+
+    <Fact>
+    Public Sub ASettingsFileThatCannotBeMadeIsReportedAndLoadStopsThere()
+        Reset()
+        Dim form As WMmemo.Form1 = WMmemo.My.MyProject.Forms.Form1
+        form.datPath = IO.Path.Combine(ProgramDir(), "missing", "WMmemo.dat")
+        Dim warning As String = Nothing
+        Answer(Sub(box)
+                   warning = box.Text
+                   box.DialogResult = DialogResult.OK
+               End Sub)
+        Raise(form, "OnLoad", EventArgs.Empty)
+
+        Assert.Equal("注意", warning)
+        Assert.Empty(Unexpected)
+    End Sub
 End Class
