@@ -52,9 +52,6 @@ Public Class NewOpenFileDialog
             End If
             jj = jj + 1
         Next
-        ' Setting the index raises SelectedIndexChanged, which sets Filter_kind_str and lists the
-        ' folder. This must happen before the ListSort below.
-        ComboBox_kind.SelectedIndex = Filter_SelectNo
 
         FileName_initial = FileName
         ' A trailing backslash is removed so that the parent folder can be found at the last
@@ -65,6 +62,9 @@ Public Class NewOpenFileDialog
         If FileName = "" Then
             FileName = "\"
         End If
+        ' Setting the index raises SelectedIndexChanged, which sets Filter_kind_str and lists the
+        ' folder. This must happen before the ListSort below.
+        ComboBox_kind.SelectedIndex = Filter_SelectNo
         ListSort()
         FileDirName_select_initial = False
     End Sub
@@ -232,7 +232,7 @@ Public Class NewOpenFileDialog
                     ' If the path has no dot, InStrRev returns 0 and the whole path is compared
                     ' against the filter.
                     FileProperty = Microsoft.VisualBasic.Right(File, Len(File) - InStrRev(File, "."))
-                    If Filter_kind_str = FileProperty Then
+                    If StrComp(Filter_kind_str, FileProperty, CompareMethod.Text) = 0 Then
                         F_OK_Flag = True
                     End If
                 End If
@@ -266,10 +266,10 @@ Public Class NewOpenFileDialog
                     If file_length >= 1024 Then
                         If file_length < 1024 * 100 Then
                             file_dec = CStr(file_length \ 1024)
-                            ' This gives one truncated tenth, from 0 to 9 because 1023 \ 103 = 9.
-                            ' For example, 1536 bytes gives 1 and 512 \ 103 = 4, so the text is
-                            ' "1.4KB".
-                            file_denum = CStr((file_length Mod 1024) \ 103)
+                            ' This gives one truncated tenth, from 0 to 9 because 10230 \ 1024 = 9.
+                            ' For example, 1536 bytes gives 1 and 5120 \ 1024 = 5, so the text is
+                            ' "1.5KB".
+                            file_denum = CStr((file_length Mod 1024) * 10 \ 1024)
                             file_length_str = file_dec & "." & file_denum & "KB"
                         Else
                             file_dec = CStr(file_length \ 1024)

@@ -86,8 +86,8 @@ Partial Public Class NewSaveFileDialog
     Private DirItemNum As Integer
     Private FileItemNum As Integer
     Private ListSort_proc As Boolean
-    Private m_columnIndex As Integer
-    Private m_order As Integer
+    Private Shared m_columnIndex As Integer
+    Private Shared m_order As Integer
     Private nIndex As Object = 0
 #End Region
 
@@ -125,9 +125,6 @@ Partial Public Class NewSaveFileDialog
             End If
             partCount += 1
         Next
-        ' Setting the index raises SelectedIndexChanged, which sets Filter_kind_str. The file
-        ' filter in ListSort depends on that value.
-        ComboBox_kind.SelectedIndex = Filter_SelectNo
 
         FileName_initial = FileName
         ' This is the text after the last "\". A path ending in "\" gives an empty name and is
@@ -139,6 +136,9 @@ Partial Public Class NewSaveFileDialog
         If FileName = "" Then
             FileName = "\"
         End If
+        ' Setting the index raises SelectedIndexChanged, which sets Filter_kind_str. The file
+        ' filter in ListSort depends on that value.
+        ComboBox_kind.SelectedIndex = Filter_SelectNo
         ListSort()
         FileDirName_select_initial = False
     End Sub
@@ -244,12 +244,12 @@ Partial Public Class NewSaveFileDialog
             For Each rootFileName As String In System.IO.Directory.GetFiles(DirName)
                 extSW = False
                 ' "*" lists every file. Otherwise the text after the last "." must equal the
-                ' pattern exactly. A name with no "." is compared as a whole.
+                ' pattern in any letter case. A name with no "." is compared as a whole.
                 If Filter_kind_str = "*" Then
                     extSW = True
                 Else
                     extStr = Microsoft.VisualBasic.Right(rootFileName, Len(rootFileName) - InStrRev(rootFileName, "."))
-                    If Filter_kind_str = extStr Then
+                    If StrComp(Filter_kind_str, extStr, CompareMethod.Text) = 0 Then
                         extSW = True
                     End If
                 End If
@@ -285,9 +285,9 @@ Partial Public Class NewSaveFileDialog
                             Dim num_KB1 As String
                             Dim num_KB2 As String
                             num_KB1 = file_size \ 1024
-                            ' Dividing the remainder by 103 gives a tenths digit of 0 to 9,
-                            ' truncated, e.g. 1536 bytes gives 1 and 512 \ 103 = 4, so "1.4KB".
-                            num_KB2 = (file_size Mod 1024) \ 103
+                            ' Ten times the remainder over 1024 gives a tenths digit of 0 to 9,
+                            ' truncated, e.g. 1536 bytes gives 1 and 5120 \ 1024 = 5, so "1.5KB".
+                            num_KB2 = (file_size Mod 1024) * 10 \ 1024
                             strKB = num_KB1 + "." + num_KB2 + "KB"
                         Else
                             Dim num_KB As String
@@ -450,7 +450,7 @@ Partial Public Class NewSaveFileDialog
             Else
                 'テキストから拡張子を取得し　選択されている拡張子が一致していればそのまま　不一致なら選択されている拡張子を加える
                 'テキスト中で拡張子が複数存在していた場合　正しく動作しないかも
-                If Filter_kind_str = Microsoft.VisualBasic.Right(TextBox_name.Text, Len(TextBox_name.Text) - InStrRev(TextBox_name.Text, ".")) Then
+                If StrComp(Filter_kind_str, Microsoft.VisualBasic.Right(TextBox_name.Text, Len(TextBox_name.Text) - InStrRev(TextBox_name.Text, ".")), CompareMethod.Text) = 0 Then
                     txt_work_name = TextBox_name.Text
                 Else
                     txt_work_name = TextBox_name.Text + "." + Filter_kind_str

@@ -38,8 +38,8 @@ Public Class FileDialogTests
             End Sub)
 
         Assert.Equal(Folder, dir)
-        Assert.Equal({"d1|フォルダ|", "a.txt|txt|512B", "b.txt|txt|1.4KB", "c.txt|txt|200KB"}, txt)
-        Assert.Equal({"d1|フォルダ|", "a.txt|txt|512B", "b.txt|txt|1.4KB", "c.txt|txt|200KB", "e.log|log|1B"}, all)
+        Assert.Equal({"d1|フォルダ|", "a.txt|txt|512B", "b.txt|txt|1.5KB", "c.txt|txt|200KB"}, txt)
+        Assert.Equal({"d1|フォルダ|", "a.txt|txt|512B", "b.txt|txt|1.5KB", "c.txt|txt|200KB", "e.log|log|1B"}, all)
         Assert.Equal(1, form.Filter_SelectNo)
     End Sub
 
@@ -105,7 +105,7 @@ Public Class FileDialogTests
                 d.TextBox_name.Text = "note"
                 d.mnuSave.PerformClick()
             End Sub)
-        Assert.Equal({"d1|フォルダ|", "a.txt|txt|512B", "b.txt|txt|1.4KB", "c.txt|txt|200KB"}, listed)
+        Assert.Equal({"d1|フォルダ|", "a.txt|txt|512B", "b.txt|txt|1.5KB", "c.txt|txt|200KB"}, listed)
         Assert.Equal(ShiftJisA, IO.File.ReadAllBytes(Folder & "\note.txt"))
         Assert.Equal("note.txt", form.Label_Name.Text)
         Assert.Equal("WMmemo", form.Text)
@@ -173,5 +173,42 @@ Public Class FileDialogTests
         Assert.Equal(4, icons)
         Assert.Equal(0, indexes(0))
         Assert.Equal({0, 1, 2, 3}, indexes.OrderBy(Function(i) i))
+    End Sub
+
+    <Fact>
+    Public Sub SaveThatCannotWriteSaysSoAndKeepsTheDocumentsName()
+        Dim form = NewForm1()
+        Dim warning As String = Nothing
+        InDialog(Of WMmemo.NewSaveFileDialog)(form.mnuFileSave,
+            Sub(d)
+                Activate(d.ListView_file, "wmtest")
+                d.ComboBox_kind.SelectedIndex = 1
+                d.TextBox_name.Text = "d1"
+                Answer(Sub(box)
+                           warning = box.Text
+                           box.DialogResult = DialogResult.OK
+                       End Sub)
+                d.mnuSave.PerformClick()
+            End Sub)
+
+        Assert.Equal("注意", warning)
+        Assert.Equal("新規.txt", form.Label_Name.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ASaveDialogMadeApartFromTheProgramsSortsByItsOwnColumn()
+        Reset()
+        Dim dialog As New WMmemo.NewSaveFileDialog
+        dialog.FileName = Folder
+        Dim byName As String() = Nothing
+        Answer(Sub(d)
+                   Raise(dialog.ListView_file, "OnColumnClick", New ColumnClickEventArgs(0))
+                   byName = Names(dialog.ListView_file)
+                   d.DialogResult = DialogResult.OK
+               End Sub)
+        dialog.ShowDialog()
+
+        Assert.Empty(Unexpected)
+        Assert.Equal({"e.log", "c.txt", "b.txt", "a.txt", "d1"}, byName)
     End Sub
 End Class
