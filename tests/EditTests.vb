@@ -1,4 +1,4 @@
-''' <summary>Jobs 2 and 5 to 9: new, closing, the title mark, editing, find and replace.</summary>
+''' <summary>New, closing, the title mark, editing, find and replace.</summary>
 Public Class EditTests
 
     <Fact>

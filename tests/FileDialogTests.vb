@@ -1,6 +1,6 @@
 ''' <summary>
-''' Jobs 3, 4, 10 and 13 through the Open and Save dialogs, in a folder made under the device's
-''' \My Documents.
+''' Opening, saving, the encodings and the simple icons through the Open and Save dialogs, in a
+''' folder made under the device's \My Documents.
 ''' </summary>
 Public Class FileDialogTests
     Const Folder As String = "\My Documents\wmtest"

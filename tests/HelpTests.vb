@@ -1,4 +1,4 @@
-''' <summary>Jobs 14 and 15: the help page and the version screen.</summary>
+''' <summary>The help page and the version screen.</summary>
 Public Class HelpTests
 
     <Fact>

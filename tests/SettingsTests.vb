@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 10 to 13: the start, and the settings kept in WMmemo.dat.</summary>
+''' <summary>The start, and the settings kept in WMmemo.dat.</summary>
 Public Class SettingsTests
 
     <Fact>
