@@ -641,8 +641,8 @@ Public Class Form1
     End Sub
 
     Private Sub HelpAbout()
-        Dim tABout As About = New About
-        tABout.ShowDialog()
+        Dim tAbout As About = New About
+        tAbout.ShowDialog()
     End Sub
 
 End Class

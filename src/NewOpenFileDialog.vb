@@ -181,7 +181,7 @@ Public Class NewOpenFileDialog
             Dim oitem As ListViewItem
             Dim oDir As System.IO.DirectoryInfo
             Dim info As SHFILEINFO
-            Dim FileProperty As String
+            Dim FileExt As String
             Dim File As String
             Dim Fileinfo As FileInfo
             Dim item_File As ListViewItem
@@ -231,8 +231,8 @@ Public Class NewOpenFileDialog
                 Else
                     ' If the path has no dot, InStrRev returns 0 and the whole path is compared
                     ' against the filter.
-                    FileProperty = Microsoft.VisualBasic.Right(File, Len(File) - InStrRev(File, "."))
-                    If StrComp(Filter_kind_str, FileProperty, CompareMethod.Text) = 0 Then
+                    FileExt = Microsoft.VisualBasic.Right(File, Len(File) - InStrRev(File, "."))
+                    If StrComp(Filter_kind_str, FileExt, CompareMethod.Text) = 0 Then
                         F_OK_Flag = True
                     End If
                 End If

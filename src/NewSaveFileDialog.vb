@@ -96,10 +96,10 @@ Partial Public Class NewSaveFileDialog
 
     Private Sub NewSaveFileDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                        Handles MyBase.Load
-        Dim delemiter_position As Char()
-        Dim delemiter_char As String = "|"
+        Dim delimiter_chars As Char()
+        Dim delimiter_char As String = "|"
 
-        delemiter_position = delemiter_char.ToCharArray()
+        delimiter_chars = delimiter_char.ToCharArray()
 
         ListView_file.Items.Clear()
         ImageList1.Images.Clear()
@@ -116,12 +116,12 @@ Partial Public Class NewSaveFileDialog
         Dim kindIndex As Integer, partCount As Integer
         ' Even parts are descriptions for the combo, odd parts are patterns. Filter_kind holds at
         ' most 11 patterns.
-        For Each index As String In Filter.Split(delemiter_position)
+        For Each part As String In Filter.Split(delimiter_chars)
             If partCount Mod 2 = 1 Then
-                Filter_kind(kindIndex) = index
+                Filter_kind(kindIndex) = part
                 kindIndex += 1
             Else
-                ComboBox_kind.Items.Add(index)
+                ComboBox_kind.Items.Add(part)
             End If
             partCount += 1
         Next
@@ -161,7 +161,7 @@ Partial Public Class NewSaveFileDialog
 #End Region
 
     Private Sub ListSort()
-        Dim PositionIndex As New ListViewHeaderComparer()
+        Dim comparer As New ListViewHeaderComparer()
         Dim itemIndex As Integer = 0
         Dim icon_count As Integer = 0
         Dim selectIndex As Integer = 0
@@ -207,15 +207,15 @@ Partial Public Class NewSaveFileDialog
 
             Dim extStr As String
             Dim extSW As Boolean
-            For Each rootDirName As String In System.IO.Directory.GetDirectories(DirName)
+            For Each dirPath As String In System.IO.Directory.GetDirectories(DirName)
                 Dim listitem_dir As New ListViewItem
-                Dim di As New System.IO.DirectoryInfo(rootDirName)
+                Dim di As New System.IO.DirectoryInfo(dirPath)
                 Dim shellInfo1 As New SHFILEINFO
                 ' The buffer is filled to the 80 characters of SizeConst before the call fills in
                 ' the type name.
                 shellInfo1.szTypeName = New String(vbNullChar, 80)
                 If SimpleIcon = False Then
-                    SHGetFileInfo(rootDirName, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME Or SHGFI_ICON Or SHGFI_SMALLICON)
+                    SHGetFileInfo(dirPath, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME Or SHGFI_ICON Or SHGFI_SMALLICON)
                     ImageList1.Images.Add(Icon.FromHandle(shellInfo1.hIcon))
                     ' icon_count follows the order in which images are added, so each ImageIndex
                     ' matches its image in ImageList1.
@@ -224,11 +224,11 @@ Partial Public Class NewSaveFileDialog
                     ' added.
                     DestroyIcon(shellInfo1.hIcon)
                 Else
-                    SHGetFileInfo(rootDirName, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME)
+                    SHGetFileInfo(dirPath, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME)
                     ' In simple mode folders use image 0 and files use image 1 of ImageList2.
                     listitem_dir.ImageIndex = 0
                 End If
-                listitem_dir.Text = Path.GetFileName(rootDirName).ToString
+                listitem_dir.Text = Path.GetFileName(dirPath).ToString
                 listitem_dir.SubItems.Add(di.CreationTime)
                 listitem_dir.SubItems.Add(shellInfo1.szTypeName)
                 ' Folders have empty size columns, so a size sort would not order them. They are
@@ -241,37 +241,37 @@ Partial Public Class NewSaveFileDialog
                 icon_count += 1
             Next
 
-            For Each rootFileName As String In System.IO.Directory.GetFiles(DirName)
+            For Each filePath As String In System.IO.Directory.GetFiles(DirName)
                 extSW = False
                 ' "*" lists every file. Otherwise the text after the last "." must equal the
                 ' pattern in any letter case. A name with no "." is compared as a whole.
                 If Filter_kind_str = "*" Then
                     extSW = True
                 Else
-                    extStr = Microsoft.VisualBasic.Right(rootFileName, Len(rootFileName) - InStrRev(rootFileName, "."))
+                    extStr = Microsoft.VisualBasic.Right(filePath, Len(filePath) - InStrRev(filePath, "."))
                     If StrComp(Filter_kind_str, extStr, CompareMethod.Text) = 0 Then
                         extSW = True
                     End If
                 End If
                 If extSW Then
                     Dim listitem_file As New ListViewItem
-                    Dim fi As New System.IO.FileInfo(rootFileName)
+                    Dim fi As New System.IO.FileInfo(filePath)
                     Dim shellInfo1 As New SHFILEINFO
                     shellInfo1.szTypeName = New String(vbNullChar, 80)
                     If SimpleIcon = False Then
-                        SHGetFileInfo(rootFileName, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME Or SHGFI_ICON Or SHGFI_SMALLICON)
+                        SHGetFileInfo(filePath, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME Or SHGFI_ICON Or SHGFI_SMALLICON)
                         ImageList1.Images.Add(Icon.FromHandle(shellInfo1.hIcon))
                         listitem_file.ImageIndex = icon_count
                         DestroyIcon(shellInfo1.hIcon)
                     Else
-                        SHGetFileInfo(rootFileName, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME)
+                        SHGetFileInfo(filePath, 0, shellInfo1, Marshal.SizeOf(shellInfo1), SHGFI_TYPENAME)
                         listitem_file.ImageIndex = 1
                     End If
-                    listitem_file.Text = Path.GetFileName(rootFileName).ToString
+                    listitem_file.Text = Path.GetFileName(filePath).ToString
                     listitem_file.SubItems.Add(fi.CreationTime)
                     ' When the shell reports an unknown type, the extension is shown instead.
                     If shellInfo1.szTypeName = "種類不明" Then
-                        listitem_file.SubItems.Add(Microsoft.VisualBasic.Right(rootFileName, Len(rootFileName) - InStrRev(rootFileName, ".")))
+                        listitem_file.SubItems.Add(Microsoft.VisualBasic.Right(filePath, Len(filePath) - InStrRev(filePath, ".")))
                     Else
                         listitem_file.SubItems.Add(shellInfo1.szTypeName)
                     End If
@@ -298,13 +298,13 @@ Partial Public Class NewSaveFileDialog
                         strKB = file_size & "B"
                     End If
                     listitem_file.SubItems.Add(strKB)
-                    Dim strSin As String
-                    Dim strNew As String
-                    strSin = fi.Length
+                    Dim strSize As String
+                    Dim strSizePad As String
+                    strSize = fi.Length
                     ' The raw byte count is right-aligned in 10 characters so the string comparer
                     ' sorts by size, e.g. "       512" before "      2048".
-                    strNew = strSin.PadLeft(10, " ")
-                    listitem_file.SubItems.Add(strNew)
+                    strSizePad = strSize.PadLeft(10, " ")
+                    listitem_file.SubItems.Add(strSizePad)
                     ' SubItem 5 marks the row kind: "1" is a folder and "2" is a file. Selection
                     ' and activation depend on these values.
                     listitem_file.SubItems.Add("2")
@@ -326,7 +326,7 @@ Partial Public Class NewSaveFileDialog
         End If
 
         '並び替え
-        List_work_dir.Sort(PositionIndex)
+        List_work_dir.Sort(comparer)
 
         ' ソート対象の列がサイズなら　ファイルは桁をそろえたサイズ列で並べる
         If sort_columnIndex = 3 Then
@@ -337,7 +337,7 @@ Partial Public Class NewSaveFileDialog
         End If
 
         '並び替え
-        List_work_file.Sort(PositionIndex)
+        List_work_file.Sort(comparer)
 
         If sort_columnIndex = 0 Then
             If sort_order = 0 Then
