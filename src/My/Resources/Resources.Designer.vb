@@ -6,8 +6,7 @@ Imports System
 Namespace My.Resources
 
     '''<summary>
-    '''  内部使用の o^<X eX gNX などA'ңݎ
-    '''     Class
+    '''  内部使用の、ローカライズされた文字列などを検索するための厳密に型指定されたリソース クラスです。
     '''</summary>
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
